@@ -1,0 +1,65 @@
+Option Strict On
+Option Explicit On
+
+Imports ICSharpCode.SharpZipLib.Zip
+Imports System.IO
+
+Module HttpModule
+
+    Public Function HttpGetString(ByVal URL As String) As String
+        Dim swr As System.Net.WebRequest = System.Net.WebRequest.Create(URL)
+        Dim srw As System.Net.WebResponse = swr.GetResponse
+        Dim MyStream As System.IO.Stream = srw.GetResponseStream
+        Dim MyStreamReader As New System.IO.StreamReader(MyStream, System.Text.Encoding.ASCII)
+        Return MyStreamReader.ReadToEnd
+    End Function
+
+    Public Function HttpGetZipStream(ByVal URL As String, ByVal statusformobj As StatusForm) As ICSharpCode.SharpZipLib.Zip.ZipFile
+        Return HttpGetZipStream(URL, "", statusformobj)
+    End Function
+
+    Public Function HttpGetZipStream(ByVal URL As String, ByVal SaveToFilename As String, ByVal statusformobj As StatusForm) As ICSharpCode.SharpZipLib.Zip.ZipFile
+        Dim resp As System.Net.WebResponse = Nothing
+        Dim stream As System.IO.Stream = Nothing
+        Dim cnt As Integer
+        Dim Data(1024) As Byte
+        Dim totalbytes As Integer
+
+        Try
+            Dim swr As System.Net.WebRequest = System.Net.WebRequest.Create(URL)
+            resp = swr.GetResponse
+            stream = resp.GetResponseStream
+            Dim m As New System.IO.MemoryStream()
+
+            ' Loop until entire file is downloaded
+            Do
+                cnt = stream.Read(Data, 0, Data.Length)
+                If cnt = 0 Then Exit Do
+                m.Write(Data, 0, cnt)
+                totalbytes += cnt
+                statusformobj.SetProgress(totalbytes, CInt(resp.ContentLength))
+            Loop
+
+            m.Seek(0, SeekOrigin.Begin)
+            Dim myzip As New ZipFile(m)
+
+            If myzip.TestArchive(True) = False Then
+                Return Nothing
+            End If
+
+
+            If Len(SaveToFilename) > 0 Then
+                Dim o As Byte() = m.ToArray()
+                File.WriteAllBytes(SaveToFilename, o)
+                m.Seek(0, SeekOrigin.Begin)
+            End If
+            Return myzip
+        Finally
+            If Not stream Is Nothing Then stream.Dispose()
+            If Not resp Is Nothing Then resp.Close()
+        End Try
+
+    End Function
+
+
+End Module
