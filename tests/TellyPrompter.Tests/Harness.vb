@@ -1,0 +1,88 @@
+Imports System.Net
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Shared test helpers: the stand-in server as the programs' proxy, a clean data folder, and the
+''' answering of modal windows (message boxes and dialogs) that a job opens.
+''' </summary>
+Module Harness
+    Public ReadOnly StubFolder As String = Path.Combine(Path.GetDirectoryName(GetType(StubServer.StubServer).Assembly.Location), "data")
+    Private server As Sockets.TcpListener
+
+    ''' <summary>
+    ''' Starts the stand-in server on a free port and makes it every WebRequest's proxy.
+    ''' </summary>
+    Sub UseServer(Optional ByVal Data As String = Nothing, Optional ByVal Payload As String = "")
+        If server IsNot Nothing Then server.Stop()
+        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port As Integer = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+        server = StubServer.StubServer.Start(port, Payload, If(Data, StubFolder))
+        WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & port)
+    End Sub
+
+    ''' <summary>
+    ''' A copy of the server's data that a test may change.
+    ''' </summary>
+    Function CopyOfServerData() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "tpdata" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(folder, "listings"))
+        For Each file As String In Directory.GetFiles(StubFolder, "*", SearchOption.AllDirectories)
+            IO.File.Copy(file, folder & file.Substring(StubFolder.Length))
+        Next
+        Return folder
+    End Function
+
+    ''' <summary>
+    ''' Empties the data folder, as on a first start.
+    ''' </summary>
+    Sub FreshDataFolder()
+        For Each file As String In Directory.GetFiles(GetFileLocation(""))
+            IO.File.Delete(file)
+        Next
+    End Sub
+
+    Function TVManOf(ByVal form As Object) As CTVMan
+        Return CType(form.GetType.GetField("tvMan", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), CTVMan)
+    End Function
+
+    Function Invoke(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return target.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Public).Invoke(target, args)
+    End Function
+
+    ''' <summary>
+    ''' The texts of the message boxes answered so far.
+    ''' </summary>
+    Public Messages As New List(Of String)
+
+    ''' <summary>
+    ''' Runs action; each modal window that opens meanwhile is handed to handle once, from a timer
+    ''' on this thread. A message box that handle leaves open is answered with answer.
+    ''' </summary>
+    Sub WithDialogs(ByVal action As Action, Optional ByVal handle As Action(Of Form) = Nothing, Optional ByVal answer As DialogResult = DialogResult.OK)
+        Dim seen As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                For Each form As Form In Application.OpenForms.Cast(Of Form).ToList
+                    If form.Visible AndAlso form.Modal AndAlso seen.Add(form) Then
+                        Dim text As FieldInfo = form.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                        If text IsNot Nothing Then Messages.Add(CStr(text.GetValue(form)))
+                        If handle IsNot Nothing Then handle(form)
+                        If text IsNot Nothing AndAlso form.Visible Then form.DialogResult = answer
+                    End If
+                Next
+            End Sub
+        Messages.Clear()
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+    End Sub
+End Module
