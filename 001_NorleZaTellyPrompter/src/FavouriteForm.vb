@@ -39,7 +39,7 @@ Friend Class FavouriteForm
         cboStartTime1.SelectedIndex = 24
         cboStartTime2.SelectedIndex = 24
 
-        tvMan = TVMan
+        Me.tvMan = TVMan
 
         Me.editFavourite = editFavourite
 

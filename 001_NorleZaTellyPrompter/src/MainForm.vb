@@ -1165,7 +1165,7 @@ Partial Friend Class MainForm
                 Me.rtbProgrammeInfo.Text = Subtitle
                 Me.rtbProgrammeInfo.SelectAll()
                 Me.rtbProgrammeInfo.SelectionFont = New Font(Me.rtbProgrammeInfo.Font, FontStyle.Bold)
-                Me.rtbProgrammeInfo.Text &= selrow("Description").ToString
+                Me.rtbProgrammeInfo.AppendText(selrow("Description").ToString)
                 Me.rtbProgrammeInfo.Select(Len(Subtitle), Len(selrow("Description").ToString))
                 Me.rtbProgrammeInfo.SelectionFont = New Font(Me.rtbProgrammeInfo.Font, FontStyle.Regular)
 

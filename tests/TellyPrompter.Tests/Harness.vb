@@ -9,7 +9,55 @@ Imports System.Reflection
 ''' </summary>
 Module Harness
     Public ReadOnly StubFolder As String = Path.Combine(Path.GetDirectoryName(GetType(StubServer.StubServer).Assembly.Location), "data")
+    Public ReadOnly PagesFolder As String = Path.Combine(Path.GetTempPath(), "tppages" & Guid.NewGuid.ToString("N"))
     Private server As Sockets.TcpListener
+
+    Sub New()
+        ' The browser engine stand-in writes each page it loads into PagesFolder.
+        Directory.CreateDirectory(PagesFolder)
+        Environment.SetEnvironmentVariable("MONO_BROWSER_ENGINE", "webkit")
+        Environment.SetEnvironmentVariable("WEBBROWSER_STANDIN_DIR", PagesFolder)
+    End Sub
+
+    ''' <summary>
+    ''' The last page that a WebBrowser loaded.
+    ''' </summary>
+    Function LastPage() As String
+        Return File.ReadAllText(Directory.GetFiles(PagesFolder).Max())
+    End Function
+
+    ''' <summary>
+    ''' Sets the program up as the first-run wizard leaves it: the channel list, Freeview in London,
+    ''' its TV channels selected and their listings downloaded.
+    ''' </summary>
+    Sub Configure()
+        FreshDataFolder()
+        Using form As New MainForm
+            Dim tvMan As CTVMan = TVManOf(form)
+            tvMan.StartingUp = False
+            tvMan.AllChannels.DownloadChannels("startup")
+            tvMan.AllChannels.CurrentPlatform = "Freeview"
+            tvMan.AllChannels.CurrentRegion = "London"
+            tvMan.AllChannels.SelectTVChannelsForPlatform("Freeview")
+            tvMan.AllChannels.ClearNewStatus()
+            tvMan.LoadProgrammes(True)
+            tvMan.SaveSettings()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Starts the main window as the program does (My.Forms.MainForm); CloseMainWindow ends it.
+    ''' </summary>
+    Function OpenMainWindow(Optional ByVal handle As Action(Of Form) = Nothing) As MainForm
+        NorleZa.TellyPrompter.My.MyProject.Forms.MainForm = Nothing
+        WithDialogs(Sub() NorleZa.TellyPrompter.My.MyProject.Forms.MainForm.Show(), handle)
+        Return NorleZa.TellyPrompter.My.MyProject.Forms.MainForm
+    End Function
+
+    Sub CloseMainWindow()
+        NorleZa.TellyPrompter.My.MyProject.Forms.MainForm.Close()
+        NorleZa.TellyPrompter.My.MyProject.Forms.MainForm = Nothing
+    End Sub
 
     ''' <summary>
     ''' Starts the stand-in server on a free port and makes it every WebRequest's proxy.

@@ -58,7 +58,7 @@ Public Class StartTests
         Assert.True(tvMan.settingsNotify)
         Assert.Equal(300, tvMan.LatestVersion)
         Assert.Null(tvMan.AllChannels("oldchannel"))
-        Assert.Equal({"BBC One", "ITV London", "News Now", "(Favourites)"}, main.lstChannel.Items.Cast(Of Object).Select(Function(i) i.ToString))
+        Assert.Equal({"BBC One", "News Now", "ITV London", "(Favourites)"}, main.lstChannel.Items.Cast(Of Object).Select(Function(i) i.ToString))
         Assert.Equal(28, tvMan.AllChannels("itvlondon").Programmes.Rows.Count)
         Assert.Equal(0, tvMan.AllChannels("newsnow").Programmes.Rows.Count)
         Assert.Equal("Displaying 4 programmes", main.tslblText.Text)
