@@ -112,6 +112,7 @@ Module Harness
     ''' </summary>
     Sub WithDialogs(ByVal action As Action, Optional ByVal handle As Action(Of Form) = Nothing, Optional ByVal answer As DialogResult = DialogResult.OK)
         Dim seen As New HashSet(Of Form)
+        Dim failure As Exception = Nothing
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
@@ -119,8 +120,18 @@ Module Harness
                     If form.Visible AndAlso form.Modal AndAlso seen.Add(form) Then
                         Dim text As FieldInfo = form.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                         If text IsNot Nothing Then Messages.Add(CStr(text.GetValue(form)))
-                        If handle IsNot Nothing Then handle(form)
-                        If text IsNot Nothing AndAlso form.Visible Then form.DialogResult = answer
+                        ' Handled from the message loop rather than this tick, so that the timer
+                        ' goes on answering the windows that the handler opens.
+                        form.BeginInvoke(New Action(
+                            Sub()
+                                Try
+                                    If handle IsNot Nothing Then handle(form)
+                                Catch ex As Exception
+                                    If failure Is Nothing Then failure = ex
+                                    form.DialogResult = DialogResult.Abort
+                                End Try
+                                If text IsNot Nothing AndAlso form.Visible Then form.DialogResult = answer
+                            End Sub))
                     End If
                 Next
             End Sub
@@ -132,5 +143,6 @@ Module Harness
             timer.Stop()
             timer.Dispose()
         End Try
+        If failure IsNot Nothing Then Throw New Exception("A dialog's handler failed", failure)
     End Sub
 End Module

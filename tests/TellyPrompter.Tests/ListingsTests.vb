@@ -1,5 +1,3 @@
-Imports System.Drawing
-
 ''' <summary>
 ''' The listings in the main window: the list, the grid, a programme's menu and printing.
 ''' </summary>
