@@ -23,6 +23,8 @@ Friend Class CWindowPos
 	Public Sub Recall(Byval frm As System.Windows.Forms.Form)
 		With frm
 			.WindowState = State
+			' Manual, or a start position such as CenterScreen moves the window again when shown.
+			.StartPosition = FormStartPosition.Manual
 			.Location = Location
 			' Fixed-size borders keep their designed size.
 			If .FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable Then _

@@ -55,6 +55,7 @@ Module Harness
     End Function
 
     Sub CloseMainWindow()
+        If NorleZa.TellyPrompter.My.MyProject.Forms.m_MainForm Is Nothing Then Return
         NorleZa.TellyPrompter.My.MyProject.Forms.MainForm.Close()
         NorleZa.TellyPrompter.My.MyProject.Forms.MainForm = Nothing
     End Sub
