@@ -23,7 +23,7 @@ Module Harness
     ''' The last page that a WebBrowser loaded.
     ''' </summary>
     Function LastPage() As String
-        Return File.ReadAllText(Directory.GetFiles(PagesFolder).Max())
+        Return File.ReadAllText(Directory.GetFiles(PagesFolder, "*.htm").Max())
     End Function
 
     ''' <summary>

@@ -126,11 +126,11 @@ Public Class SettingsTests
     Private Shared Function StartNotification() As Boolean
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TellyPrompter.exe") & """ /notify") With {.UseShellExecute = False}
         info.EnvironmentVariables("http_proxy") = CType(Net.WebRequest.DefaultWebProxy, Net.WebProxy).Address.ToString
-        Dim pages As Integer = Directory.GetFiles(PagesFolder).Length
+        Dim pages As Integer = Directory.GetFiles(PagesFolder, "*.htm").Length
         Using notify As Process = Process.Start(info)
             For wait As Integer = 1 To 300
                 If notify.WaitForExit(100) Then Return False
-                If Directory.GetFiles(PagesFolder).Length > pages AndAlso LastPage().Contains("<h1>TellyPrompter</h1>") Then
+                If Directory.GetFiles(PagesFolder, "*.htm").Length > pages AndAlso LastPage().Contains("<h1>TellyPrompter</h1>") Then
                     notify.Kill()
                     Return True
                 End If
