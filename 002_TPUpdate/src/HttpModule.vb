@@ -54,6 +54,9 @@ Module HttpModule
                 m.Seek(0, SeekOrigin.Begin)
             End If
             Return myzip
+        Catch ex As Exception
+            ' A download that fails gives Nothing, as a damaged one does.
+            Return Nothing
         Finally
             If Not stream Is Nothing Then stream.Dispose()
             If Not resp Is Nothing Then resp.Close()
