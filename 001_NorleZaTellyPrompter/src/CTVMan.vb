@@ -257,6 +257,10 @@ Bottom:
             StatusFormObj.SetProgress(AllChannels.CountDownloads(CChannel.DownloadStates.Finished), AllChannels.CountSelected)
 Check_Download:
             If AllChannels.CountDownloads(CChannel.DownloadStates.Finished) <> AllChannels.CountSelected AndAlso AllChannels.CountDownloads(CChannel.DownloadStates.Failed) <= 0 Then GoTo Next_Download
+            ' Downloads already started finish before the file is written.
+            Do While AllChannels.CountDownloads(CChannel.DownloadStates.InProgress) > 0
+                Application.DoEvents()
+            Loop
             '
             fs = File.Create(GetFileLocation("Programmes.tmp"))
             zipOutStream = New ZipOutputStream(fs)

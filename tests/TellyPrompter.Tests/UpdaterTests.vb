@@ -35,12 +35,15 @@ Public Class UpdaterTests
                 Dim window As String = Process.Start(search).StandardOutput.ReadToEnd.Trim
                 If window <> "" AndAlso boxes < Keys.Length Then
                     Threading.Thread.Sleep(300)
-                    Process.Start("xdotool", "windowfocus --sync " & window.Split(CChar(vbLf))(0) & " key " & Keys(boxes)).WaitForExit()
+                    ' The updater's windows are the newest, so their ids are the highest.
+                    Dim newest As Long = window.Split(CChar(vbLf)).Max(Function(id) CLng(id))
+                    Process.Start("xdotool", "windowfocus --sync " & newest & " key " & Keys(boxes)).WaitForExit()
                     boxes += 1
                     Threading.Thread.Sleep(300)
                 End If
             Next
             If Not updater.HasExited Then updater.Kill()
+            updater.WaitForExit()
             Assert.Equal(0, updater.ExitCode)
         End Using
         Return boxes
