@@ -107,6 +107,7 @@ Public Class ListingsTests
         ' The browser and mail items hand their address on; Debian's Mono cannot open one here.
         main.mnuProgramme_GoogleSearch.PerformClick()
         main.mnuProgramme_IMDBSearch.PerformClick()
+        main.mnuHelp_WebSite.PerformClick()
 
         Dim shown As New List(Of String)
         WithDialogs(Sub()

@@ -111,6 +111,24 @@ Public Class SettingsTests
             Assert.Equal(2, Text.RegularExpressions.Regex.Matches(page, ">The Quiz Hour<").Count)
             Assert.Contains("<span title=""header=[&lt;span", page)
 
+            Dim shown As New List(Of String)
+            tvMan.LatestVersion = 301
+            notification = New NotificationForm(tvMan)
+            WithDialogs(Sub() shown.Add(notification.ShowDialog().ToString),
+                        Sub(window)
+                            If window Is notification Then
+                                shown.Add(CStr(notification.lnkNewVersion.Visible))
+                                notification.mnuFile_Print.PerformClick()
+                                notification.mnuHelp_About.PerformClick()
+                                notification.cmdOpen.PerformClick()
+                            ElseIf TypeOf window Is AboutForm Then
+                                shown.Add(window.Text)
+                                window.Close()
+                            End If
+                        End Sub)
+            Assert.Equal({"True", "About TellyPrompter", "OK"}, shown)
+            Assert.Equal({"No printers could be detected on your computer."}, Messages)
+
             tvMan.Favourites.Clear()
             tvMan.settingsNotificationDays = 1
             notification = New NotificationForm(tvMan)
