@@ -21,32 +21,32 @@ Public Class UpdaterTests
     End Sub
 
     ''' <summary>
-    ''' Runs TPUpdate with the arguments, pressing the keys in turn on each message box it shows;
-    ''' gives the number of message boxes.
+    ''' Runs TPUpdate with the arguments, answering its message boxes in turn with the keys (each
+    ''' key is pressed again until its box has gone); gives the number of message boxes.
     ''' </summary>
     Private Function RunUpdater(ByVal Arguments As String, ParamArray Keys() As String) As Integer
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(Folder, "TPUpdate.exe") & """ " & Arguments) With {.UseShellExecute = False, .WorkingDirectory = Folder}
         info.EnvironmentVariables("http_proxy") = CType(Net.WebRequest.DefaultWebProxy, Net.WebProxy).Address.ToString
-        Dim boxes As Integer = 0
+        Dim boxes As New Dictionary(Of Long, Integer)
         Using updater As Process = Process.Start(info)
             For wait As Integer = 1 To 100
                 If updater.WaitForExit(300) Then Exit For
                 Dim search As New ProcessStartInfo("xdotool", "search --onlyvisible --name ^TellyPrompter$") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-                Dim window As String = Process.Start(search).StandardOutput.ReadToEnd.Trim
-                If window <> "" AndAlso boxes < Keys.Length Then
-                    Threading.Thread.Sleep(300)
-                    ' The updater's windows are the newest, so their ids are the highest.
-                    Dim newest As Long = window.Split(CChar(vbLf)).Max(Function(id) CLng(id))
-                    Process.Start("xdotool", "windowfocus --sync " & newest & " key " & Keys(boxes)).WaitForExit()
-                    boxes += 1
-                    Threading.Thread.Sleep(300)
+                Dim windows As String = Process.Start(search).StandardOutput.ReadToEnd.Trim
+                If windows = "" Then Continue For
+                ' The updater's windows are the newest, so their ids are the highest.
+                Dim newest As Long = windows.Split(CChar(vbLf)).Max(Function(id) CLng(id))
+                If Not boxes.ContainsKey(newest) Then boxes.Add(newest, boxes.Count)
+                If boxes(newest) < Keys.Length Then
+                    Threading.Thread.Sleep(200)
+                    Process.Start("xdotool", "windowfocus --sync " & newest & " key " & Keys(boxes(newest))).WaitForExit()
                 End If
             Next
             If Not updater.HasExited Then updater.Kill()
             updater.WaitForExit()
             Assert.Equal(0, updater.ExitCode)
         End Using
-        Return boxes
+        Return boxes.Count
     End Function
 
     Private Function Started() As String
