@@ -28,14 +28,14 @@ Public Class UpdaterTests
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(Folder, "TPUpdate.exe") & """ " & Arguments) With {.UseShellExecute = False, .WorkingDirectory = Folder}
         info.EnvironmentVariables("http_proxy") = CType(Net.WebRequest.DefaultWebProxy, Net.WebProxy).Address.ToString
         Dim boxes As New Dictionary(Of Long, Integer)
+        Dim others As String() = Windows()
         Using updater As Process = Process.Start(info)
             For wait As Integer = 1 To 100
                 If updater.WaitForExit(300) Then Exit For
-                Dim search As New ProcessStartInfo("xdotool", "search --onlyvisible --name ^TellyPrompter$") With {.UseShellExecute = False, .RedirectStandardOutput = True}
-                Dim windows As String = Process.Start(search).StandardOutput.ReadToEnd.Trim
-                If windows = "" Then Continue For
+                Dim shown As String() = Windows().Except(others).ToArray
+                If shown.Length = 0 Then Continue For
                 ' The updater's windows are the newest, so their ids are the highest.
-                Dim newest As Long = windows.Split(CChar(vbLf)).Max(Function(id) CLng(id))
+                Dim newest As Long = shown.Max(Function(id) CLng(id))
                 If Not boxes.ContainsKey(newest) Then boxes.Add(newest, boxes.Count)
                 If boxes(newest) < Keys.Length Then
                     Threading.Thread.Sleep(200)
@@ -47,6 +47,14 @@ Public Class UpdaterTests
             Assert.Equal(0, updater.ExitCode)
         End Using
         Return boxes.Count
+    End Function
+
+    ''' <summary>
+    ''' The visible windows called TellyPrompter, as message boxes are.
+    ''' </summary>
+    Private Shared Function Windows() As String()
+        Dim search As New ProcessStartInfo("xdotool", "search --onlyvisible --name ^TellyPrompter$") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Return Process.Start(search).StandardOutput.ReadToEnd.Split({CChar(vbLf)}, StringSplitOptions.RemoveEmptyEntries)
     End Function
 
     Private Function Started() As String
