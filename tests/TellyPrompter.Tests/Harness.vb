@@ -131,7 +131,7 @@ Module Harness
                                     If failure Is Nothing Then failure = ex
                                     form.DialogResult = DialogResult.Abort
                                 End Try
-                                If text IsNot Nothing AndAlso form.Visible Then form.DialogResult = answer
+                                If text IsNot Nothing AndAlso form.Visible AndAlso form.DialogResult = DialogResult.None Then form.DialogResult = answer
                             End Sub))
                     End If
                 Next

@@ -26,6 +26,27 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub FirstRun_CancelAsksFirst()
+        Dim stillOpen As Boolean
+        Using main As New MainForm
+            Dim wizard As New WelcomeForm(main, TVManOf(main))
+            WithDialogs(Sub() wizard.ShowDialog(),
+                        Sub(form)
+                            If form IsNot wizard Then
+                                form.DialogResult = If(Messages.Count = 1, DialogResult.No, DialogResult.Yes)
+                                Return
+                            End If
+                            wizard.cmdCancel.PerformClick()
+                            stillOpen = wizard.DialogResult = DialogResult.None
+                            wizard.cmdCancel.PerformClick()
+                        End Sub)
+            Assert.Equal(DialogResult.Cancel, wizard.DialogResult)
+        End Using
+        Assert.True(stillOpen)
+        Assert.Equal({"Are you sure you wish to cancel the setup wizard?", "Are you sure you wish to cancel the setup wizard?"}, Messages)
+    End Sub
+
+    <Fact>
     Public Sub FirstRun_WizardDownloadsChannelsAndListings_AndTheMainWindowListsThem()
         Dim pages As New List(Of String)
         WithDialogs(
