@@ -162,7 +162,7 @@ Friend Class CChannelCollection
 
     ''' <summary>
     ''' Bubble sort on the selected ids. A radio channel always moves after a TV channel,
-    ''' whatever the names or numbers. Otherwise channels sort by Name or by
+    ''' whatever the names or numbers. Channels of the same type sort by Name or by
     ''' ActiveChannelNumber. A zero channel number is never swapped on number, so such a channel
     ''' keeps its place among its neighbours. Example by number with TV A(5), radio B, TV C(2):
     ''' the first pass gives A,C,B, the second gives C,A,B, and the third makes no swap.
@@ -181,7 +181,7 @@ Friend Class CChannelCollection
                 doSwap = False
                 If Item(Arr(n + 1)).Type = CChannel.ChannelType.TV AndAlso Item(Arr(n)).Type = CChannel.ChannelType.Radio Then
                     doSwap = True
-                Else
+                ElseIf Item(Arr(n + 1)).Type = Item(Arr(n)).Type Then
                     If SortByName Then
                         If Item(Arr(n + 1)).Name < Item(Arr(n)).Name Then doSwap = True
                     Else

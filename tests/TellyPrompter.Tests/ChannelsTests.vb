@@ -63,6 +63,11 @@ Public Class ChannelsTests
             Assert.Equal({1, 3, 9999, 9999}, {channels("bbcone").ActiveChannelNumber, channels("itvwales").ActiveChannelNumber, channels("filmfour").ActiveChannelNumber, channels("radiofour").ActiveChannelNumber})
             Assert.Equal("bbcone,itvwales,filmfour,radiofour", channels.GetSortedChannelIDs(False))
             Assert.Equal("bbcone,filmfour,itvwales,radiofour", channels.GetSortedChannelIDs(True))
+            ' A TV channel whose name sorts after the radio channel's still goes before it.
+            channels("filmfour").Name = "Sports One"
+            Dim byName = Threading.Tasks.Task.Run(Function() channels.GetSortedChannelIDs(True))
+            Assert.True(byName.Wait(10000), "Sorting by name never ended")
+            Assert.Equal("bbcone,itvwales,filmfour,radiofour", byName.Result)
             channels.CurrentPlatform = "DigitalRadio"
             Assert.Equal(704, channels("radiofour").ActiveChannelNumber)
         End Using
