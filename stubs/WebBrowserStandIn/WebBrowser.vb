@@ -2,8 +2,9 @@
 ' (the assembly mono-webkit, class Mono.WebKit.WebBrowser). Debian ships no browser engine, so this
 ' one draws nothing and runs no script. It holds one page: loading a page (DocumentText, Render, or
 ' a navigation to a local file) raises LoadStarted, LoadCommited and LoadFinished, so ReadyState
-' reaches Complete and DocumentCompleted fires; GetElementById finds an element in the page text.
-' With WEBBROWSER_STANDIN_DIR set, each page loaded is also written there as a numbered .htm file.
+' reaches Complete and DocumentCompleted fires; a reload loads the page held again, without
+' LoadCommited. GetElementById finds an element in the page text. With WEBBROWSER_STANDIN_DIR set,
+' each page loaded (not reloaded) is also written there as a numbered .htm file.
 ' Members that nothing calls throw NotImplementedException.
 '
 ' Visual Basic cannot implement IWebBrowser.CreateNewWindow (its delegate returns a value), so
@@ -113,19 +114,21 @@ Namespace Mono.WebKit
 
         ''' <summary>
         ''' Loads html (Nothing for a web address, which has no page here) after LoadStarted, unless
-        ''' a handler cancels it.
+        ''' a handler cancels it. A reload stays at the same address: it raises no LoadCommited
+        ''' (Navigated, on which the channel logo, hidden for a channel without one, would show
+        ''' again after every dialog) and writes no new page file.
         ''' </summary>
-        Friend Sub LoadPage(ByVal html As String, ByVal uri As String)
+        Friend Sub LoadPage(ByVal html As String, ByVal uri As String, Optional ByVal Reloading As Boolean = False)
             Dim started As New LoadStartedEventArgs(uri, "")
             Self.Raise("LoadStarted", started)
             If started.Cancel OrElse html Is Nothing Then Return
             myDocument.Page = html
             myDocument.Url = uri
             Dim folder As String = Environment.GetEnvironmentVariable("WEBBROWSER_STANDIN_DIR")
-            If Len(folder) > 0 Then
+            If Len(folder) > 0 AndAlso Not Reloading Then
                 File.WriteAllText(Path.Combine(folder, (Directory.GetFiles(folder, "*.htm").Length + 1).ToString("0000") & ".htm"), html)
             End If
-            Self.Raise("LoadCommited", New LoadCommitedEventArgs(uri))
+            If Not Reloading Then Self.Raise("LoadCommited", New LoadCommitedEventArgs(uri))
             Self.Raise("LoadFinished", New LoadFinishedEventArgs(uri))
         End Sub
 
@@ -146,6 +149,10 @@ Namespace Mono.WebKit
 
         Private Sub Render(ByVal html As String, ByVal uri As String, ByVal contentType As String)
             LoadPage(html, uri)
+        End Sub
+
+        Friend Sub Reload()
+            LoadPage(myDocument.Page, myDocument.Url, True)
         End Sub
 
         Private ReadOnly Property Document As IDocument
@@ -195,9 +202,11 @@ Namespace Mono.WebKit
         End Sub
 
         ''' <summary>
-        ''' Mono reloads whenever the control is shown; the page held is drawn nowhere, so it stays.
+        ''' Mono's WebBrowser.Refresh (called whenever the control is disabled or enabled, as when its
+        ''' form opens a modal dialog) drops its Document and reloads; the page held is loaded again.
         ''' </summary>
         Private Sub Reload(ByVal [option] As ReloadOption)
+            myEngine.Reload()
         End Sub
     End Class
 

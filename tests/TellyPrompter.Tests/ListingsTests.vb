@@ -29,6 +29,7 @@ Public Class ListingsTests
         main.lstDay.SelectedIndex = 1
         Assert.Equal({Format(Today.AddDays(1), "dddd") & "|", "09:00 - 11:00|Morning Show", "19:30 - 20:00|Coronation Lane", "20:00 - 21:00|The Quiz Hour", "23:30 - 01:00|Night Owls"}, Texts(main))
         Assert.Equal("Displaying 4 programmes", main.tslblText.Text)
+        Assert.Contains("src=""http://logos.example/itvlondon.png""", LastPage())
         Dim favourite As Color = Color.FromArgb(255, SystemColors.Window.R, CInt(SystemColors.Window.G * 0.8), CInt(SystemColors.Window.B * 0.6))
         Assert.Equal({False, False, True, False}, main.lvwProgrammes.Items.Cast(Of ListViewItem).Skip(1).Select(Function(i) i.BackColor = favourite))
 
@@ -53,6 +54,11 @@ Public Class ListingsTests
 
         main.lstChannel.SelectedIndex = 1
         Assert.Equal({"|No listings information is available for this channel at present.", "|Please refresh the programme data and try again."}, Texts(main))
+
+        ' No logo without a channel; a dialog over the window leaves it hidden.
+        main.lstChannel.SelectedIndex = 3
+        WithDialogs(Sub() main.mnuHelp_About.PerformClick(), Sub(form) form.Close())
+        Assert.False(main.webChannelLogo.Visible)
     End Sub
 
     <Fact>

@@ -84,5 +84,10 @@ Public Class StartTests
         Assert.Equal(0, tvMan.AllChannels("newsnow").Programmes.Rows.Count)
         Assert.Equal("Displaying 4 programmes", main.tslblText.Text)
         Assert.Equal({Format(Today, "dddd"), "06:00 - 09:00", "17:00 - 17:30", "19:00 - 19:30", "22:30 - 23:30"}, main.lvwProgrammes.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+
+        ' The wizard was a modal dialog over the main window; the grid's page still serves.
+        main.mnuView_Grid.PerformClick()
+        Assert.Equal("Displaying 8 programmes from 3 channels", main.tslblText.Text)
+        Assert.Equal(3, Text.RegularExpressions.Regex.Matches(LastPage(), "<div class=""Channel""").Count)
     End Sub
 End Class
