@@ -82,11 +82,11 @@ Public Module StubServer
                 For Each channel As XmlElement In ChannelList.SelectNodes("/TellyPrompter/Channels/Channel")
                     list.Append(channel("RTID").InnerText & "|" & channel("Name").InnerText & vbCrLf)
                 Next
-                Return Encoding.ASCII.GetBytes(list.ToString)
+                Return Encoding.UTF8.GetBytes(list.ToString)
             Case url.AbsolutePath.StartsWith("/xmltv/") AndAlso name.EndsWith(".dat")
                 Dim source As String = Path.Combine(DataFolder, "listings", Path.GetFileNameWithoutExtension(name) & ".txt")
                 If Not File.Exists(source) Then Return Nothing
-                Return Encoding.ASCII.GetBytes(Listing(File.ReadAllLines(source)))
+                Return Encoding.UTF8.GetBytes(Listing(File.ReadAllLines(source)))
         End Select
         Return Nothing
     End Function
