@@ -285,7 +285,7 @@ Check_Download:
     '
     Private Sub CompressString(ByVal zip As ZipOutputStream, ByVal EntryFilename As String, ByVal data As String)
         If data Is Nothing Then data = ""
-        Dim bytes() As Byte = Encoding.Default.GetBytes(data)
+        Dim bytes() As Byte = UTF8Encoding.UTF8.GetBytes(data)
         Dim crc As New Crc32
         zip.SetLevel(9)
         Dim ze As New ZipEntry(EntryFilename)

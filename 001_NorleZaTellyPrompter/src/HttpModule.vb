@@ -38,11 +38,10 @@ Module HttpModule
                 ioStream = wr.GetResponseStream()
 
                 ' Create a stream reader
-                ioStreamReader = New StreamReader(ioStream, Encoding.ASCII)
+                ioStreamReader = New StreamReader(ioStream, Encoding.UTF8)
 
                 ' Read the contents
                 If True Then
-                    ' ASCII decoding turns any byte above 127 into '?'.
                     HttpGetString = ioStreamReader.ReadToEnd()
                 End If
 

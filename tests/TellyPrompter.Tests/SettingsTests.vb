@@ -144,6 +144,8 @@ Public Class SettingsTests
     Private Shared Function StartNotification() As Boolean
         Dim info As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TellyPrompter.exe") & """ /notify") With {.UseShellExecute = False}
         info.EnvironmentVariables("http_proxy") = CType(Net.WebRequest.DefaultWebProxy, Net.WebProxy).Address.ToString
+        ' As on a system whose code page is not UTF-8.
+        info.EnvironmentVariables("LANG") = "C"
         Dim pages As Integer = Directory.GetFiles(PagesFolder, "*.htm").Length
         Using notify As Process = Process.Start(info)
             For wait As Integer = 1 To 300
@@ -161,8 +163,14 @@ Public Class SettingsTests
     <Fact>
     Public Sub NotifyStart_ShowsTheFavourites_ButClosesWhenShownTodayOrWhenNothingIsFound()
         Dim settings As String = File.ReadAllText(GetFileLocation("Settings.dat"))
+        ' Listings last fetched yesterday are fetched again, and a title beyond ASCII comes through whole.
+        Dim data As String = CopyOfServerData()
+        Dim listing As String = Path.Combine(data, "listings", "26.txt")
+        File.WriteAllText(listing, File.ReadAllText(listing).Replace("The Quiz Hour", "The Quiz Hour " & ChrW(&H2013) & " Finals"))
+        UseServer(data)
+        File.SetLastWriteTime(GetFileLocation("Programmes.dat"), Today.AddDays(-1))
         Assert.True(StartNotification())
-        Assert.Contains("The Quiz Hour", LastPage())
+        Assert.Contains("The Quiz Hour " & ChrW(&H2013) & " Finals", LastPage())
         Assert.Contains("<LastStartupNotification>" & Format(Today, "yyyy-MM-dd"), File.ReadAllText(GetFileLocation("Settings.dat")))
 
         File.WriteAllText(GetFileLocation("Settings.dat"), File.ReadAllText(GetFileLocation("Settings.dat")).Replace("<NotifyOncePerDay>False", "<NotifyOncePerDay>True"))
