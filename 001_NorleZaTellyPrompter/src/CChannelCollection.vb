@@ -125,7 +125,7 @@ Friend Class CChannelCollection
         Dim channel As CChannel
         For Each channel In Me
             If channel.Type = CChannel.ChannelType.Radio Then
-                If Not (channel.ChannelNumbers.Item(Platform) Is Nothing) AndAlso Not channel.Active Then
+                If Not (channel.ChannelNumbers.Item(Platform) Is Nothing) AndAlso channel.Active Then
                     channel.Selected = True
                 Else
                     channel.Selected = False

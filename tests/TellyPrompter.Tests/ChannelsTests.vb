@@ -94,6 +94,9 @@ Public Class ChannelsTests
             channels.IncludeAllRegions = False
             channels.SelectTVChannelsForPlatform("Freeview")
             Assert.Equal("radiofour,bbcone", channels.GetSelectedChannelIds)
+            channels("radiofour").Selected = False
+            channels.SelectRadioChannelsForPlatform("DigitalRadio")
+            Assert.Equal("radiofour,bbcone", channels.GetSelectedChannelIds)
         End Using
     End Sub
 
