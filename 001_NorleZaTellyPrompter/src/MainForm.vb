@@ -928,6 +928,7 @@ Partial Friend Class MainForm
 #Region " Listing user actions "
     Private Sub PrintProgrammeList()
         'Print currently-displayed listings page (i.e. just the channel)
+        If Me.lstChannel.SelectedItem Is Nothing Then Exit Sub ' no channels, nothing to print
         Dim sb As New Text.StringBuilder
 
         sb.AppendLine("<html>")

@@ -149,6 +149,16 @@ Public Class ListingsTests
         main.mnuView_Grid.PerformClick()
         WithDialogs(Sub() main.mnuFile_Print.PerformClick())
         Assert.Equal({"Sorry, the programme grid cannot be printed."}, Messages)
+
+        ' With no channel selected the channel list is empty, and there is nothing to print.
+        main.mnuView_List.PerformClick()
+        For Each channel As CChannel In TVManOf(main).AllChannels
+            channel.Selected = False
+        Next
+        main.DisplayChannels()
+        Dim pages As Integer = Directory.GetFiles(PagesFolder, "*.htm").Length
+        main.mnuFile_Print.PerformClick()
+        Assert.Equal(pages, Directory.GetFiles(PagesFolder, "*.htm").Length)
     End Sub
 
     <Fact>
