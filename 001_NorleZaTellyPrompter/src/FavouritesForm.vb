@@ -142,6 +142,7 @@ Friend Class FavouritesForm
 			DisplayFavourites(favourite.Description)
 
 		End If
+		favouritesform.Dispose()
 
 	End Sub
 
@@ -194,6 +195,7 @@ Friend Class FavouritesForm
 			DisplayFavourites(favourite.Description)
 
 		End If
+		favouritesform.Dispose()
 
 	End Sub
 
@@ -309,6 +311,7 @@ Friend Class FavouritesForm
 			DisplayFavourites(favourite.Description)
 
 		End If
+		favouritesform.Dispose()
 
 	End Sub
 

@@ -1016,6 +1016,7 @@ Partial Friend Class MainForm
                 DisplayProgrammes(True)
             End If
         End If
+        FavouriteForm.Dispose()
 
     End Sub
     Private Sub FindProgrammes(Optional ByVal SearchFavourite As CFavourite = Nothing)
@@ -1489,6 +1490,7 @@ Partial Friend Class MainForm
         'Show application version information
         Dim AboutForm As New AboutForm
         AboutForm.ShowDialog(Me)
+        AboutForm.Dispose()
         AboutForm = Nothing
     End Sub
 #End Region

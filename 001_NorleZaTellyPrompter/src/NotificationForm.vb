@@ -229,6 +229,7 @@ Footer: s.AppendLine("<table class=""Footer""><tr>")
     Private Sub mnuHelp_About_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp_About.Click
         Dim AboutForm As New AboutForm
         AboutForm.ShowDialog(Me)
+        AboutForm.Dispose()
         AboutForm = Nothing
     End Sub
 
