@@ -350,8 +350,8 @@ Friend Class CChannelCollection
                 myTVMan.StatusFormObj.SetStatusText("Retrieving channel information...")
             End If
 
-            ' During startup, errors in this block are swallowed, yet lastRefresh still
-            ' becomes Today and True is returned. Otherwise they are rethrown to the outer
+            ' During startup, errors in this block are swallowed and False is returned, leaving
+            ' lastRefresh as it was. Otherwise they are rethrown to the outer
             ' Catch, which shows the message and returns False.
             Try
                 Dim xmlDoc As XmlDocument
@@ -473,6 +473,7 @@ Friend Class CChannelCollection
                 End If
                 'Otherwise just quietly ignore the problem.  The channels list will either
                 'be populated with the hard coded list, or left empty.
+                Return False
             End Try
             ' This is set before SaveSettings, so the saved LastRefresh is today's date.
             lastRefresh = Today
