@@ -28,6 +28,7 @@ Friend Class CHelp
     filename = Path.Combine(Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location), filename)
     If Not File.Exists(filename) Then
       MsgBox("Unable to locate help file '" & filename & "'", MsgBoxStyle.Exclamation)
+      Exit Sub
     End If
 
     ' The page is named after the enum member, so search opens HelpFiles/search.htm and renaming a
