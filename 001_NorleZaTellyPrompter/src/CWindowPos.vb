@@ -47,7 +47,7 @@ Friend Class CWindowPos
 		End Get
 		Set(ByVal Value As String)
 			Dim data() As String
-			data = Split(Value, ":")
+			data = Split(Value, ":", 6)
 			' Fewer than five fields leaves every member unchanged.
 			If data.Length < 5 Then Exit Property
 			' An unknown state name throws before any field changes.
@@ -56,8 +56,7 @@ Friend Class CWindowPos
 			Location.Y = Val(data(2))
 			Size.Width = Val(data(3))
 			Size.Height = Val(data(4))
-			' Only exactly six fields restore WindowInfo, so info containing a colon comes back
-			' empty.
+			' The sixth field is the rest of the value, so WindowInfo may contain colons.
 			If data.Length = 6 Then
 				WindowInfo = data(5)
 			Else
