@@ -192,7 +192,10 @@ Friend Class WelcomeForm
                         ' Populate platform list
 
                         ' Radio boxes
-                        cboRadioPlatform.Items.Add("Don't include any radio stations")
+                        If cboTVPlatform.Items.Count = 0 Then
+                            cboRadioPlatform.Items.Clear()
+                            cboRadioPlatform.Items.Add("Don't include any radio stations")
+                        End If
 
                         ' TV boxes
                         If cboTVPlatform.Items.Count = 0 Then
