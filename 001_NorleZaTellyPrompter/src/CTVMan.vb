@@ -193,7 +193,7 @@ DoFromDisk: ' This is snappy
                 If entry Is Nothing Then Exit Do
                 If Not entry.IsDirectory Then
                     Dim data(entry.Size - 1) As Byte
-                    zipInputStream.Read(data, 0, data.Length)
+                    ICSharpCode.SharpZipLib.Core.StreamUtils.ReadFully(zipInputStream, data)
                     Dim strContent As String = UTF8Encoding.UTF8.GetString(data)
                     Dim strChannelId As String = Path.GetFileNameWithoutExtension(entry.Name)
                     Dim objChannel As CChannel = AllChannels.Item(strChannelId)
@@ -452,6 +452,7 @@ Check_Download:
         Else
             regKey.DeleteValue("TellyPrompter", False)
         End If
+        regKey.Close()
         '
     End Sub
     '

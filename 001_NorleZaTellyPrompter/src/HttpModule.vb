@@ -144,6 +144,7 @@ Module HttpModule
             If Not ZipArchive.TestArchive(True) Then
 
                 ' CRC is incorrect, bail
+                ZipArchive.Close()
                 HttpGetZipStream = Nothing
 
             Else
