@@ -8,10 +8,11 @@ Module HttpModule
 
     Public Function HttpGetString(ByVal URL As String) As String
         Dim swr As System.Net.WebRequest = System.Net.WebRequest.Create(URL)
-        Dim srw As System.Net.WebResponse = swr.GetResponse
-        Dim MyStream As System.IO.Stream = srw.GetResponseStream
-        Dim MyStreamReader As New System.IO.StreamReader(MyStream, System.Text.Encoding.ASCII)
-        Return MyStreamReader.ReadToEnd
+        Using srw As System.Net.WebResponse = swr.GetResponse
+            Dim MyStream As System.IO.Stream = srw.GetResponseStream
+            Dim MyStreamReader As New System.IO.StreamReader(MyStream, System.Text.Encoding.UTF8)
+            Return MyStreamReader.ReadToEnd
+        End Using
     End Function
 
     Public Function HttpGetZipStream(ByVal URL As String, ByVal statusformobj As StatusForm) As ICSharpCode.SharpZipLib.Zip.ZipFile
@@ -44,6 +45,7 @@ Module HttpModule
             Dim myzip As New ZipFile(m)
 
             If myzip.TestArchive(True) = False Then
+                myzip.Close()
                 Return Nothing
             End If
 

@@ -41,7 +41,9 @@ Module MainModule
                             Continue For
                         End If
                         Dim b(CInt(entry.Size - 1)) As Byte
-                        newzip.GetInputStream(i).Read(b, 0, b.Length)
+                        Using entryStream As Stream = newzip.GetInputStream(i)
+                            ICSharpCode.SharpZipLib.Core.StreamUtils.ReadFully(entryStream, b)
+                        End Using
                         Dim bakfname As String = fname & ".bak"
 
                         ' rename existing file
