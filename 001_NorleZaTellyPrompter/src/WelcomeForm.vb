@@ -191,15 +191,11 @@ Friend Class WelcomeForm
 
                         ' Populate platform list
 
-                        ' Radio boxes
-                        If cboTVPlatform.Items.Count = 0 Then
-                            cboRadioPlatform.Items.Clear()
-                            cboRadioPlatform.Items.Add("Don't include any radio stations")
-                        End If
-
-                        ' TV boxes
+                        ' Radio and TV boxes
                         If cboTVPlatform.Items.Count = 0 Then
                             ' clean list
+                            cboRadioPlatform.Items.Clear()
+                            cboRadioPlatform.Items.Add("Don't include any radio stations")
                             For Each CPlatform In myTVMan.AllChannels.Platforms
                                 ' Platforms of any other type are not listed.
                                 If CPlatform.Type = CChannel.ChannelType.TV Then
