@@ -6,7 +6,7 @@ Imports System.Globalization
 Imports System.Threading
 Imports Microsoft.Win32
 Imports ICSharpCode.SharpZipLib.Zip
-Imports ICSharpCode.SharpZipLib.Checksums
+Imports ICSharpCode.SharpZipLib.Checksum
 Friend Class CTVMan
     Friend AllChannels As CChannelCollection
     Friend Favourites As CFavouriteCollection
