@@ -300,7 +300,7 @@ Friend Class ChannelSelectorForm
 
     End Sub
 
-    Private Sub mnuAllOrNone_All_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAppChannels_SelectAll.Click
+    Private Sub mnuAppChannels_SelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAppChannels_SelectAll.Click
         With lvwChannels
             For Each item As System.Windows.Forms.ListViewItem In .Items
                 item.Checked = True
@@ -308,7 +308,7 @@ Friend Class ChannelSelectorForm
         End With
     End Sub
 
-    Private Sub mnuAllOrNone_None_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAppChannels_SelectNone.Click
+    Private Sub mnuAppChannels_SelectNone_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAppChannels_SelectNone.Click
         With lvwChannels
             For Each item As System.Windows.Forms.ListViewItem In .Items
                 item.Checked = False
@@ -316,7 +316,7 @@ Friend Class ChannelSelectorForm
         End With
     End Sub
 
-    Private Sub mnuAllOrNone_OnlyThisOne_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAppChannels_SelectThis.Click
+    Private Sub mnuAppChannels_SelectThis_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAppChannels_SelectThis.Click
         With lvwChannels
             For Each item As System.Windows.Forms.ListViewItem In .Items
                 ' SelectedItems(0) exists because the Opening handler hides this item when nothing
@@ -477,7 +477,7 @@ Friend Class ChannelSelectorForm
         If Not disableStatus Then UpdateStatus()
     End Sub
 
-    Private Sub lvwChannels_SelectedIndexChanged1(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwChannels.SelectedIndexChanged
+    Private Sub lvwChannels_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwChannels.SelectedIndexChanged
         ShowChannelInfo()
     End Sub
 

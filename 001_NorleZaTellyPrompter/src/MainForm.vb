@@ -1449,7 +1449,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub mnuFavourites_View_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFavourites_Organise.Click
+    Private Sub mnuFavourites_Organise_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFavourites_Organise.Click
         'Show favourite information
         Dim FavouritesForm As New FavouritesForm(tvMan)
         FavouritesForm.ShowDialog(Me)
@@ -1630,7 +1630,7 @@ Partial Friend Class MainForm
 #End Region
 
 #Region " Menu item - Version comparison "
-    Private Sub ToolStripStatusLabel1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tslblNewVersion.Click
+    Private Sub tslblNewVersion_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tslblNewVersion.Click
         If tvMan.NewVersionAvailable() Then Me.Close()
     End Sub
 #End Region

@@ -202,7 +202,7 @@ Public Class SettingsTests
         WithDialogs(Sub() main.mnuHelp_CheckForUpdates.PerformClick(), later)
         Assert.Equal(301, TVManOf(main).LatestVersion)
         Assert.True(main.tslblNewVersion.Visible)
-        WithDialogs(Sub() Invoke(main, "ToolStripStatusLabel1_Click", main.tslblNewVersion, EventArgs.Empty), later)
+        WithDialogs(Sub() Invoke(main, "tslblNewVersion_Click", main.tslblNewVersion, EventArgs.Empty), later)
         Assert.Equal(2, offered.Count)
         Assert.True(main.Visible)
     End Sub
