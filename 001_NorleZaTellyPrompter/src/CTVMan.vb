@@ -439,11 +439,11 @@ Check_Download:
     End Sub
     '
     Private Sub UpdateRegistry()
-        Dim regHKLM As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser
+        Dim regHKCU As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser
         Dim strCmd As String = """" & Reflection.Assembly.GetExecutingAssembly.Location() & """ /notify"
         '
-        Dim regKey As Microsoft.Win32.RegistryKey = regHKLM.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
-        If regKey Is Nothing Then regKey = regHKLM.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
+        Dim regKey As Microsoft.Win32.RegistryKey = regHKCU.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
+        If regKey Is Nothing Then regKey = regHKCU.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
         If settingsNotify Then
             If regKey.GetValue("TellyPrompter") Is Nothing OrElse _
             regKey.GetValue("TellyPrompter").ToString <> strCmd Then

@@ -763,7 +763,7 @@ Partial Friend Class MainForm
 
 
                     'Add programme details for roll-over display
-                    sb.Append(" onmouseout=""unhighlight(this)"" onmouseover=""highlight(this, '" & HttpUtility.HtmlAttributeEncode(HttpUtility.JavaScriptStringEncode(channel.ID & ":" & CStr(programmeIndex))) & "')""")
+                    sb.Append(" onmouseout=""unhighlight(this)"" onmouseover=""highlight(this, '" & HttpUtility.HtmlAttributeEncode(HttpUtility.JavaScriptStringEncode(channel.Id & ":" & CStr(programmeIndex))) & "')""")
 
                     'Add meta-data to tooltip
                     sb.Append(" title=""" & DisplayProgrammeGrid_BuildTooltip(channel, row) & """")
@@ -1925,37 +1925,37 @@ Partial Friend Class MainForm
     Public Property WindowInfo() As String Implements IWindowInfo.WindowInfo
         Get
             ' Stored as "listSplit|channelSplit|view|sort", for example "251|200|List|Number".
-            Dim nameBuffer As String
-            nameBuffer = Me.splitListAndDescription.SplitterDistance.ToString
-            nameBuffer &= "|" & Me.splitChannelsAndContent.SplitterDistance.ToString
-            nameBuffer &= "|" & Me.currentView
-            nameBuffer &= "|" & IIf(Me.mnuView_SortByName.Checked, "Name", "Number").ToString
-            Return nameBuffer
+            Dim info As String
+            info = Me.splitListAndDescription.SplitterDistance.ToString
+            info &= "|" & Me.splitChannelsAndContent.SplitterDistance.ToString
+            info &= "|" & Me.currentView
+            info &= "|" & IIf(Me.mnuView_SortByName.Checked, "Name", "Number").ToString
+            Return info
         End Get
         Set(ByVal Value As String)
             Dim parts() As String = Split(Value, "|")
 
 
             ' try to restore values; if error ignore and start afresh
-            Dim newsplitlistanddescription As Integer
+            Dim newSplitterDistance As Integer
 
             ' Defaults are set first, then overwritten only by values inside the form's size. Val
             ' gives 0 for non-numeric text, so a bad entry keeps the default.
             Me.splitListAndDescription.SplitterDistance = CInt(Me.splitListAndDescription.Height * 0.9)
 
             If parts.Length >= 1 Then
-                newsplitlistanddescription = CInt(Val(parts(0)))
-                If newsplitlistanddescription > 0 And newsplitlistanddescription < Me.Height Then
-                    Me.splitListAndDescription.SplitterDistance = newsplitlistanddescription
+                newSplitterDistance = CInt(Val(parts(0)))
+                If newSplitterDistance > 0 And newSplitterDistance < Me.Height Then
+                    Me.splitListAndDescription.SplitterDistance = newSplitterDistance
                 End If
 
             End If
 
             Me.splitChannelsAndContent.SplitterDistance = 200
             If parts.Length >= 2 Then
-                newsplitlistanddescription = CInt(Val(parts(1)))
-                If newsplitlistanddescription > 0 And newsplitlistanddescription < Me.Width Then
-                    Me.splitChannelsAndContent.SplitterDistance = newsplitlistanddescription
+                newSplitterDistance = CInt(Val(parts(1)))
+                If newSplitterDistance > 0 And newSplitterDistance < Me.Width Then
+                    Me.splitChannelsAndContent.SplitterDistance = newSplitterDistance
                 End If
             End If
 

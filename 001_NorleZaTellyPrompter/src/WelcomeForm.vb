@@ -187,7 +187,7 @@ Friend Class WelcomeForm
                         ' successful
                         myTVMan.LoadSettings()
                         myTVMan.AllChannels.ClearNewStatus()
-                        Dim CPlatform As CPlatform
+                        Dim platform As CPlatform
 
                         ' Populate platform list
 
@@ -196,23 +196,23 @@ Friend Class WelcomeForm
                             ' clean list
                             cboRadioPlatform.Items.Clear()
                             cboRadioPlatform.Items.Add("Don't include any radio stations")
-                            For Each CPlatform In myTVMan.AllChannels.Platforms
+                            For Each platform In myTVMan.AllChannels.Platforms
                                 ' Platforms of any other type are not listed.
-                                If CPlatform.Type = CChannel.ChannelType.TV Then
-                                    cboTVPlatform.Items.Add(CPlatform)
+                                If platform.Type = CChannel.ChannelType.TV Then
+                                    cboTVPlatform.Items.Add(platform)
                                 End If
-                                If CPlatform.Type = CChannel.ChannelType.Radio Then
-                                    cboRadioPlatform.Items.Add(CPlatform)
+                                If platform.Type = CChannel.ChannelType.Radio Then
+                                    cboRadioPlatform.Items.Add(platform)
                                 End If
                             Next
                         End If
 
                         ' Get TV region list
                         If cboTVRegion.Items.Count = 0 Then
-                            Dim CRegion As CRegion
+                            Dim region As CRegion
 
-                            For Each CRegion In myTVMan.AllChannels.Regions
-                                cboTVRegion.Items.Add(CRegion)
+                            For Each region In myTVMan.AllChannels.Regions
+                                cboTVRegion.Items.Add(region)
                             Next
                         End If
 
