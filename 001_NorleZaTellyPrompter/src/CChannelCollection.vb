@@ -362,18 +362,18 @@ Friend Class CChannelCollection
                 Dim refreshDate As Date, queryString As String
 
                 queryString = "?Mode=" & channelMode & "&Version=" & myTVMan.CurrentVersion
-                Dim liteZipFile As ICSharpCode.SharpZipLib.Zip.ZipFile = HttpGetZipStream("http://www.norleza.com/windows/files/tellyprompter/TellyPrompterInfo3.zdat" & queryString, myTVMan.StatusFormObj)
+                Dim zipFile As ICSharpCode.SharpZipLib.Zip.ZipFile = HttpGetZipStream("http://www.norleza.com/windows/files/tellyprompter/TellyPrompterInfo3.zdat" & queryString, myTVMan.StatusFormObj)
                 refreshDate = Now()
                 ' Returning here leaves lastRefresh unchanged. The Finally block still hides
                 ' the status form, although it was shown only outside notify mode.
-                If liteZipFile Is Nothing Then Return False
+                If zipFile Is Nothing Then Return False
 
                 ' Only the first non-directory entry in the archive is read. Any others are
                 ' ignored.
-                For i = 0 To CInt(liteZipFile.Count) - 1
-                    Dim zipEntry As ICSharpCode.SharpZipLib.Zip.ZipEntry = liteZipFile.EntryByIndex(i)
+                For i = 0 To CInt(zipFile.Count) - 1
+                    Dim zipEntry As ICSharpCode.SharpZipLib.Zip.ZipEntry = zipFile.EntryByIndex(i)
                     If Not zipEntry.IsDirectory Then
-                        Dim zipStream As System.IO.Stream = liteZipFile.GetInputStream(i)
+                        Dim zipStream As System.IO.Stream = zipFile.GetInputStream(i)
                         Using contentStream As New System.IO.MemoryStream()
                             zipStream.CopyTo(contentStream)
                             xmlText = System.Text.Encoding.UTF8.GetString(contentStream.ToArray())

@@ -112,19 +112,19 @@ Friend Class FavouriteForm
 
     Private Sub ShowChannels()
 
-        Dim tmpStr As String
-        Dim tmpStr2 As String = Nothing
+        Dim channelId As String
+        Dim channelNames As String = Nothing
 
         If Channels = "*" Then
             txtChannels.Text = "All"
         Else
             ' Parse the string
-            For Each tmpStr In Split(Channels, ",")
+            For Each channelId In Split(Channels, ",")
                 ' Len(Nothing) is 0, so no separator goes before the first name.
-                If Len(tmpStr2) > 0 Then tmpStr2 = tmpStr2 & ", "
-                tmpStr2 = tmpStr2 & tvMan.AllChannels(tmpStr).Name
+                If Len(channelNames) > 0 Then channelNames = channelNames & ", "
+                channelNames = channelNames & tvMan.AllChannels(channelId).Name
             Next
-            txtChannels.Text = tmpStr2
+            txtChannels.Text = channelNames
         End If
 
     End Sub

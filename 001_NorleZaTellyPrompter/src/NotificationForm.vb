@@ -104,26 +104,26 @@ Friend Class NotificationForm
         End If
         s.AppendLine("<p>&nbsp;</p>")
 
-        Dim FirstPass As Date
-        Dim PDate As Date
+        Dim headingDate As Date
+        Dim startDate As Date
         Dim CurrentChannel As CChannel
 
         For Each row As DataRow In Favourites.Rows
-            ' Rows skipped here never set FirstPass, so a day whose programmes have all finished
+            ' Rows skipped here never set headingDate, so a day whose programmes have all finished
             ' gets no header.
             If CDate(row("End")) >= Now OrElse myTVMan.settingsNotifyIncludeFinished Then          'Check programme hasn't yet finished
-                If FirstPass <> Nothing Then PDate = CDate(row("Start"))
-                ' The first row always gets a header because FirstPass is still the empty date.
+                If headingDate <> Nothing Then startDate = CDate(row("Start"))
+                ' The first row always gets a header because headingDate is still the empty date.
                 ' After that only the day of the month is compared, so rows must arrive in start
                 ' order to get one header per day.
-                If Not (FirstPass <> Nothing AndAlso PDate.Day = FirstPass.Day) Then
+                If Not (headingDate <> Nothing AndAlso startDate.Day = headingDate.Day) Then
                     'Write out a new day header
-                    If FirstPass <> Nothing Then
+                    If headingDate <> Nothing Then
                         s.AppendLine("<p>&nbsp;</p>")
                     End If
-                    FirstPass = CDate(row("Start"))
+                    headingDate = CDate(row("Start"))
                     ' "dddd" gives the full weekday name, such as Monday.
-                    s.AppendLine("<h2>" & Format(FirstPass, "dddd") & "</h2>")
+                    s.AppendLine("<h2>" & Format(headingDate, "dddd") & "</h2>")
                 End If
 
                 CurrentChannel = myTVMan.AllChannels.Item(row("Channel").ToString)

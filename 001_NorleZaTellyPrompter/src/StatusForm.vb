@@ -12,8 +12,8 @@ Friend Class StatusForm
         Me.Location = New Point(Owner.Left + (Owner.Width - Me.Width) \ 2, Owner.Top + (Owner.Height - Me.Height) \ 2)
         Me.Refresh()
     End Sub
-    Public Sub SetStatusText(ByVal mesage As String)
-        lblCurrentStatus.Text = mesage
+    Public Sub SetStatusText(ByVal message As String)
+        lblCurrentStatus.Text = message
         Me.Refresh()
         ' DoEvents repaints while the caller blocks the UI thread, and also runs other queued
         ' events.

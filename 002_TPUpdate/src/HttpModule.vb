@@ -7,9 +7,9 @@ Imports System.IO
 Module HttpModule
 
     Public Function HttpGetString(ByVal URL As String) As String
-        Dim swr As System.Net.WebRequest = System.Net.WebRequest.Create(URL)
-        Using srw As System.Net.WebResponse = swr.GetResponse
-            Dim MyStream As System.IO.Stream = srw.GetResponseStream
+        Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(URL)
+        Using response As System.Net.WebResponse = request.GetResponse
+            Dim MyStream As System.IO.Stream = response.GetResponseStream
             Dim MyStreamReader As New System.IO.StreamReader(MyStream, System.Text.Encoding.UTF8)
             Return MyStreamReader.ReadToEnd
         End Using
@@ -27,8 +27,8 @@ Module HttpModule
         Dim totalbytes As Integer
 
         Try
-            Dim swr As System.Net.WebRequest = System.Net.WebRequest.Create(URL)
-            resp = swr.GetResponse
+            Dim request As System.Net.WebRequest = System.Net.WebRequest.Create(URL)
+            resp = request.GetResponse
             stream = resp.GetResponseStream
             Dim m As New System.IO.MemoryStream()
 

@@ -4,8 +4,8 @@ Friend Class StatusForm
         InitializeComponent()
     End Sub
 
-    Public Sub SetStatusText(ByVal mesage As String)
-        lblCurrentStatus.Text = mesage
+    Public Sub SetStatusText(ByVal message As String)
+        lblCurrentStatus.Text = message
         Me.Refresh()
         Application.DoEvents()
     End Sub
