@@ -42,7 +42,7 @@ Friend Class ChannelSelectorForm
     ''' for all channels.
     ''' </summary>
     Public Sub New(ByVal TVMan As CTVMan, ByVal mode As SelectionModeEnum, Optional ByVal SearchChannelIds As String = "")
-        MyBase.new()
+        MyBase.New()
         InitializeComponent()
         myTVMan = TVMan
         myMode = mode
@@ -228,7 +228,7 @@ Friend Class ChannelSelectorForm
     Private Sub PopulateChannelNumbers(ByVal ForList As System.Windows.Forms.ListView)
         For Each item As System.Windows.Forms.ListViewItem In ForList.Items
             Dim sChannelId As String = item.Tag
-            Dim ch As CChannel = MyTVMan.AllChannels(sChannelId)
+            Dim ch As CChannel = myTVMan.AllChannels(sChannelId)
             Dim iChannelNo As Integer = ch.ActiveChannelNumber
             ' Numbers 0 and 9999 are shown as an empty cell.
             If (iChannelNo <> 0) And (iChannelNo <> 9999) Then
@@ -357,7 +357,7 @@ Friend Class ChannelSelectorForm
 
         If lvwChannels.SelectedItems.Count > 0 Then
             Dim sChannelId As String = lvwChannels.SelectedItems(0).Tag.ToString
-            selectedChannel = MyTVMan.AllChannels(sChannelId)
+            selectedChannel = myTVMan.AllChannels(sChannelId)
 
             ' Set up the actions for the clicked channel.
             mnuAppChannels_SelectThis.Text = "Select &Only '" & lvwChannels.SelectedItems(0).Text & "'"
@@ -396,7 +396,7 @@ Friend Class ChannelSelectorForm
         ' Selecting by platform is not offered in search mode.
         If myMode = SelectionModeEnum.SelectAppChannels Or myMode = SelectionModeEnum.SelectNewChannels Then
             mnuAppChannels_SelectForPlatform.Visible = True
-            mnuAppChannels_SelectForPlatform.Text = "&Select All " & MyTVMan.AllChannels.CurrentPlatform & " Channels"
+            mnuAppChannels_SelectForPlatform.Text = "&Select All " & myTVMan.AllChannels.CurrentPlatform & " Channels"
         Else
             mnuAppChannels_SelectForPlatform.Visible = False
         End If
@@ -412,7 +412,7 @@ Friend Class ChannelSelectorForm
     Private Sub cboCurrentPlatform_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCurrentPlatform.SelectedIndexChanged
 
         ' Change the current platform to display the new channel numbers
-        MyTVMan.AllChannels.CurrentPlatform = cboCurrentPlatform.Items(cboCurrentPlatform.SelectedIndex).ToString
+        myTVMan.AllChannels.CurrentPlatform = cboCurrentPlatform.Items(cboCurrentPlatform.SelectedIndex).ToString
 
         ' And show the new channel numbers for this platform
         PopulateChannelNumbers(lvwChannels)
