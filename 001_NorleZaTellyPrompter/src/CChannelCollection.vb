@@ -220,8 +220,8 @@ Friend Class CChannelCollection
                 Platforms.Clear()
                 For Each xmlPlatform In xmlDoc.SelectNodes("/TellyPrompter/Platforms/Platform")
                     Platform = New CPlatform
-                    Platform.Name = CStr(GetXMLNodeValue(xmlPlatform, "Name", ""))
-                    Platform.TypeString = CStr(GetXMLNodeValue(xmlPlatform, "Type", ""))
+                    Platform.Name = GetXMLNodeValue(xmlPlatform, "Name", "")
+                    Platform.TypeString = GetXMLNodeValue(xmlPlatform, "Type", "")
                     Platforms.Add(Platform)
                 Next
 
@@ -229,7 +229,7 @@ Friend Class CChannelCollection
                 Regions.Clear()
                 For Each xmlRegion In xmlDoc.SelectNodes("/TellyPrompter/Regions/Region")
                     Region = New CRegion
-                    Region.Name = CStr(GetXMLNodeValue(xmlRegion, "Name", ""))
+                    Region.Name = GetXMLNodeValue(xmlRegion, "Name", "")
                     Regions.Add(Region)
                 Next
 
@@ -240,19 +240,19 @@ Friend Class CChannelCollection
                 lastRefresh = CDate(GetXMLNodeValue(xmlChannels, "LastRefresh", Format(Today, "yyyy-MM-dd")))
                 For Each xmlChannel In xmlDoc.SelectNodes("/TellyPrompter/Channels/Channel")
                     Channel = New CChannel(myTVMan)
-                    Channel.Id = CStr(GetXMLNodeValue(xmlChannel, "Id", ""))
-                    Channel.RTID = CStr(GetXMLNodeValue(xmlChannel, "RTID", ""))
-                    Channel.Name = CStr(GetXMLNodeValue(xmlChannel, "Name", ""))
-                    Channel.Description = CStr(GetXMLNodeValue(xmlChannel, "Description", ""))
-                    Channel.LogoURL = CStr(GetXMLNodeValue(xmlChannel, "LogoURL", ""))
-                    Channel.HomeURL = CStr(GetXMLNodeValue(xmlChannel, "HomeURL", ""))
-                    Channel.TypeString = CStr(GetXMLNodeValue(xmlChannel, "Type", ""))
-                    Channel.Region = CStr(GetXMLNodeValue(xmlChannel, "Region", ""))
-                    Channel.Category = CStr(GetXMLNodeValue(xmlChannel, "Category", ""))
+                    Channel.Id = GetXMLNodeValue(xmlChannel, "Id", "")
+                    Channel.RTID = GetXMLNodeValue(xmlChannel, "RTID", "")
+                    Channel.Name = GetXMLNodeValue(xmlChannel, "Name", "")
+                    Channel.Description = GetXMLNodeValue(xmlChannel, "Description", "")
+                    Channel.LogoURL = GetXMLNodeValue(xmlChannel, "LogoURL", "")
+                    Channel.HomeURL = GetXMLNodeValue(xmlChannel, "HomeURL", "")
+                    Channel.TypeString = GetXMLNodeValue(xmlChannel, "Type", "")
+                    Channel.Region = GetXMLNodeValue(xmlChannel, "Region", "")
+                    Channel.Category = GetXMLNodeValue(xmlChannel, "Category", "")
                     ' Any value but "0" means selected, including a missing element. A missing
                     ' New element means not new.
-                    Channel.Selected = CBool(IIf(GetXMLNodeValue(xmlChannel, "Selected", "") = "0", False, True))
-                    Channel.IsNew = CBool(IIf(GetXMLNodeValue(xmlChannel, "New", "0") = "0", False, True))
+                    Channel.Selected = GetXMLNodeValue(xmlChannel, "Selected", "") <> "0"
+                    Channel.IsNew = GetXMLNodeValue(xmlChannel, "New", "0") <> "0"
 
                     Channel.ChannelNumbers.Clear()
                     For Each xmlChannelNumber In xmlChannel.SelectNodes("ChannelNumbers/*")
@@ -400,8 +400,8 @@ Friend Class CChannelCollection
                 Platforms.Clear()
                 For Each xmlPlatform In xmlDoc.SelectNodes("/TellyPrompter/Platforms/Platform")
                     Platform = New CPlatform
-                    Platform.Name = CStr(GetXMLNodeValue(xmlPlatform, "Name", ""))
-                    Platform.TypeString = CStr(GetXMLNodeValue(xmlPlatform, "Type", ""))
+                    Platform.Name = GetXMLNodeValue(xmlPlatform, "Name", "")
+                    Platform.TypeString = GetXMLNodeValue(xmlPlatform, "Type", "")
                     Platforms.Add(Platform)
                 Next
 
@@ -409,13 +409,13 @@ Friend Class CChannelCollection
                 Regions.Clear()
                 For Each xmlRegion In xmlDoc.SelectNodes("/TellyPrompter/Regions/Region")
                     Region = New CRegion
-                    Region.Name = CStr(GetXMLNodeValue(xmlRegion, "Name", ""))
+                    Region.Name = GetXMLNodeValue(xmlRegion, "Name", "")
                     Regions.Add(Region)
                 Next
 
                 'Load channels
                 For Each xmlChannel In xmlDoc.SelectNodes("/TellyPrompter/Channels/Channel")
-                    channelName = CStr(GetXMLNodeValue(xmlChannel, "Id", ""))
+                    channelName = GetXMLNodeValue(xmlChannel, "Id", "")
                     ' An existing channel matched by Id keeps its Selected and IsNew values.
                     ' Only a channel unseen before starts as new and unselected.
                     channel = Item(channelName)
@@ -427,14 +427,14 @@ Friend Class CChannelCollection
                         channel.Selected = False
                         Add(channel)
                     End If
-                    channel.Name = CStr(GetXMLNodeValue(xmlChannel, "Name", ""))
-                    channel.Description = CStr(GetXMLNodeValue(xmlChannel, "Description", ""))
-                    channel.RTID = CStr(GetXMLNodeValue(xmlChannel, "RTID", ""))
-                    channel.LogoURL = CStr(GetXMLNodeValue(xmlChannel, "LogoURL", ""))
-                    channel.HomeURL = CStr(GetXMLNodeValue(xmlChannel, "HomeURL", ""))
-                    channel.TypeString = CStr(GetXMLNodeValue(xmlChannel, "Type", ""))
-                    channel.Region = CStr(GetXMLNodeValue(xmlChannel, "Region", ""))
-                    channel.Category = CStr(GetXMLNodeValue(xmlChannel, "Category", ""))
+                    channel.Name = GetXMLNodeValue(xmlChannel, "Name", "")
+                    channel.Description = GetXMLNodeValue(xmlChannel, "Description", "")
+                    channel.RTID = GetXMLNodeValue(xmlChannel, "RTID", "")
+                    channel.LogoURL = GetXMLNodeValue(xmlChannel, "LogoURL", "")
+                    channel.HomeURL = GetXMLNodeValue(xmlChannel, "HomeURL", "")
+                    channel.TypeString = GetXMLNodeValue(xmlChannel, "Type", "")
+                    channel.Region = GetXMLNodeValue(xmlChannel, "Region", "")
+                    channel.Category = GetXMLNodeValue(xmlChannel, "Category", "")
 
                     channel.ChannelNumbers.Clear()
                     For Each xmlChannelNumber In xmlChannel.SelectNodes("ChannelNumbers/*")

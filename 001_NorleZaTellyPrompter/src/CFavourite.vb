@@ -69,7 +69,7 @@ Friend Class CFavourite
             'Not a favourite if channel is not this channel
             If Channels = "*" OrElse InStr("," & Channels & ",", "," & Programme.Item("Channel").ToString & ",", CompareMethod.Text) > 0 Then
                 'Not a favourite if day of week don't match
-                If Days = "*" OrElse InStr(Days, CType(CType(Programme.Item("Start"), DateTime).DayOfWeek, DayOfWeek).ToString, CompareMethod.Text) > 0 Then
+                If Days = "*" OrElse InStr(Days, CType(Programme.Item("Start"), DateTime).DayOfWeek.ToString, CompareMethod.Text) > 0 Then
                     'Get start time
                     dTime = CType(Programme.Item("Start"), DateTime).TimeOfDay.TotalMinutes
                     ' After is inclusive, Before is exclusive, and Between is inclusive at both

@@ -10,7 +10,7 @@ Friend Class SelectDaysForm
         For i As Integer = 0 To 6
             ' Item index equals the DayOfWeek value, Sunday first; later loops assume these seven
             ' items.
-            Dim d As String = System.Enum.GetName(GetType(System.DayOfWeek), i).ToString
+            Dim d As String = System.Enum.GetName(GetType(System.DayOfWeek), i)
             Dim s As Integer = clbDays.Items.Add(d)
             ' Case-insensitive substring test: "monday,FRIDAY" checks Monday and Friday.
             If InStr(Me.Days, d, CompareMethod.Text) > 0 Then
