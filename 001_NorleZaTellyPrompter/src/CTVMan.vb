@@ -162,8 +162,7 @@ Download:   ' The file is out of date.
             Return result
             '
 DoFromDisk: ' This is snappy
-            Dim result2 As Boolean = LoadProgrammes_FromDisk()
-            Return result2
+            Return LoadProgrammes_FromDisk()
             '
         Catch ex As Exception
             MsgBox("TellyPrompter was unable to retrieve update information from the internet." & vbCrLf & _
@@ -177,7 +176,6 @@ DoFromDisk: ' This is snappy
     End Function
     '
     Private Function LoadProgrammes_FromDisk() As Boolean
-        Dim zipFile As ZipFile = Nothing
         Dim fs As FileStream = Nothing
         Dim zipInputStream As ZipInputStream = Nothing
         Try
@@ -214,7 +212,6 @@ DoFromDisk: ' This is snappy
         Finally
             If Not fs Is Nothing Then fs.Dispose()
             If Not zipInputStream Is Nothing Then zipInputStream.Dispose()
-            If Not zipFile Is Nothing Then zipFile.Close()
         End Try
     End Function
     '
@@ -392,7 +389,6 @@ Check_Download:
     '
     Public Shared Function CreateProgrammeDataTable() As DataTable
         Dim tbl As New DataTable
-        tbl = New DataTable
         tbl.Columns.Add("Title", GetType(String))
         tbl.Columns.Add("Subtitle", GetType(String))
         tbl.Columns.Add("Description", GetType(String))

@@ -232,9 +232,9 @@ Friend Class ChannelSelectorForm
             Dim iChannelNo As Integer = ch.ActiveChannelNumber
             ' Numbers 0 and 9999 are shown as an empty cell.
             If (iChannelNo <> 0) And (iChannelNo <> 9999) Then
-                item.SubItems(1).Text = iChannelNo
+                item.SubItems(CHANNELCOLUMN).Text = iChannelNo
             Else
-                item.SubItems(1).Text = ""
+                item.SubItems(CHANNELCOLUMN).Text = ""
             End If
         Next
     End Sub

@@ -41,9 +41,7 @@ Module HttpModule
                 ioStreamReader = New StreamReader(ioStream, Encoding.UTF8)
 
                 ' Read the contents
-                If True Then
-                    HttpGetString = ioStreamReader.ReadToEnd()
-                End If
+                HttpGetString = ioStreamReader.ReadToEnd()
 
                 ' All done
                 Exit For

@@ -70,7 +70,6 @@ Partial Friend Class MainForm
         ' Adds seven single days, today plus six, to both lists. Only lstDay also gets "Whole
         ' week" at index 7.
         Do
-            Dim I As Integer = dayCount
             Me.lstDay.Items.Add( _
                     Format(DateAdd(DateInterval.Day, dayCount, Today), _
                            "dddd, dd MMM yyyy"))
@@ -1649,11 +1648,8 @@ Partial Friend Class MainForm
                 RepaintListview = False
             End If
 
-            ' Grid work runs only when the minute changes, not on every one-second tick. The
-            ' script call rebuilds the now-line position with literal 150s in place of
-            ' GRID_CHANNELWIDTH and GRID_HOURWIDTH. Those literals must stay equal to the
-            ' constants or the marker drifts off the grid. In list view only the colours are
-            ' refreshed.
+            ' Grid work runs only when the minute changes, not on every one-second tick. In list
+            ' view only the colours are refreshed.
             If Minute(Now) <> LastMinute Then
                 LastMinute = Minute(Now)
                 'The minutes part of the time has changed, update grid view if visible
@@ -1662,7 +1658,7 @@ Partial Friend Class MainForm
                                         AndAlso Me.webGridListing.Visible Then
                     'Update grid view using Javascript
                     Me.webGridListing.Document.Window.DomWindow.execscript( _
-                                "update(" & 150 + CInt(Now.TimeOfDay.TotalMinutes) * 150 / 60 & ")", "JavaScript")
+                                "update(" & GRID_CHANNELWIDTH + CInt(Now.TimeOfDay.TotalMinutes) * GRID_HOURWIDTH / 60 & ")", "JavaScript")
                 ElseIf Me.mnuView_List.Checked Then
                     '(re-colour only to save a re-fresh)
                     Me.DisplayProgrammes(True)

@@ -105,7 +105,7 @@ Module UtilModule
                 PreChar += LineLength + 1
             ElseIf InStrRev(NextCharString, " ") > 1 Then
                 NextCharString = Left$(NextCharString, InStrRev(NextCharString, " ") - 1)
-                SourceText = Left$(SourceText, PreChar - 1) & NextCharString & vbCr & Mid(SourceText, PreChar + Len(NextCharString) + 2 - 1)
+                SourceText = Left$(SourceText, PreChar - 1) & NextCharString & vbCr & Mid(SourceText, PreChar + Len(NextCharString) + 1)
                 PreChar += Len(NextCharString) + 1
             Else
                 ' No usable space: split after LineLength characters, dropping nothing.

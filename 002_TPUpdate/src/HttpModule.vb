@@ -51,8 +51,7 @@ Module HttpModule
 
 
             If Len(SaveToFilename) > 0 Then
-                Dim o As Byte() = m.ToArray()
-                File.WriteAllBytes(SaveToFilename, o)
+                File.WriteAllBytes(SaveToFilename, m.ToArray())
                 m.Seek(0, SeekOrigin.Begin)
             End If
             Return myzip
