@@ -3,13 +3,11 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' This class is an implementation of the 'IComparer' interface.
+''' Sorts ListViewItems by one column. With Order set to None, every pair compares equal.
 ''' </summary>
 Public Class ListViewColumnSorter
     Implements IComparer
 
-	''' <summary>
-	''' Sorts ListViewItems by one column. With Order set to None, every pair compares equal.
-	''' </summary>
 	Private ColumnToSort As Integer
 	Private OrderOfSort As SortOrder
 	Private ObjectCompare As CaseInsensitiveComparer

@@ -87,7 +87,7 @@ Partial Friend Class MainForm
         With Me.lvwProgrammes
             .Columns.Clear()
             .Columns.Add("Time", 90, HorizontalAlignment.Center)
-            ' The constructor does the same sum: 185 is 90 + 80 plus 15 spare.
+            ' 185 is the Time and Type widths, 90 + 80, plus 15 spare.
             .Columns.Add("Title", .Width - 185, HorizontalAlignment.Left)
             .Columns.Add("Type", 80, HorizontalAlignment.Left)
         End With
